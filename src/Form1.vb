@@ -26,10 +26,10 @@ Public Class Form1
     Private Sub btnStopListening_Click(sender As Object, e As EventArgs) Handles btnStopListening.Click
         Try
             If listener IsNot Nothing Then
+                AppendDebug("Servidor detenido.")
                 appRunning = False ' Detén la aplicación
                 listener.Stop()    ' Detén el servidor
                 listener = Nothing ' Libera la referencia
-                AppendDebug("Servidor detenido.")
             Else
                 AppendDebug("El servidor ya estaba detenido.")
             End If
@@ -55,6 +55,7 @@ Public Class Form1
         Dim ip As IPAddress = IPAddress.Parse(serverIp)
         listener = New TcpListener(ip, port)
         listener.Start()
+        appRunning = True
         ListenForConnections()
     End Sub
 
@@ -155,6 +156,7 @@ Public Class Form1
         ' Detén el servidor antes de cerrar
         appRunning = False
         listener?.Stop()
+        NotifyIcon1.Dispose()
     End Sub
 
     Private Sub SaveCodeToFile(scannedCode As String)

@@ -119,7 +119,7 @@ Public Class JobsTests
                 Assert.Contains("Servidor detenido.", form.txtDebug.Text)
                 Assert.Equal("Arrancar", form.Barrancar.Text)
                 Assert.Equal("Estado > El servidor está detenido.", form.LEstado.Text)
-                WaitFor(Function() False, 1)
+                WaitFor(Function() False, 1) ' como un usuario, el formulario atiende la parada antes de arrancar
                 form.Barrancar.PerformClick()
                 Assert.EndsWith("Datos recibidos OK", Post(18087, "ABC123"))
                 Assert.Contains("Código escaneado: ABC123", form.txtDebug.Text)

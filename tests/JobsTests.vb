@@ -179,13 +179,20 @@ Public Class JobsTests
     End Sub
 
     <Fact>
-    Public Sub Job11_ExitStopsServerAndClosesWindow()
+    Public Sub Job11_ExitStopsServerClosesWindowAndRemovesTrayIcon()
         WithForm(
             Sub(form)
-                Listen(form, 18091)
-                form.NotifyIcon1.ContextMenuStrip.Items(1).PerformClick()
+                Dim trayIconGone As Boolean = False
+                AddHandler form.NotifyIcon1.Disposed, Sub() trayIconGone = True
+                AddHandler form.Shown,
+                    Sub()
+                        Listen(form, 18091)
+                        form.NotifyIcon1.ContextMenuStrip.Items(1).PerformClick()
+                    End Sub
+                Application.Run(form) ' como el programa: vuelve cuando se cierra el formulario principal
                 Assert.True(form.IsDisposed)
+                Assert.True(trayIconGone)
                 Assert.True(Refused(18091))
-            End Sub)
+            End Sub, show:=False)
     End Sub
 End Class

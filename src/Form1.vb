@@ -53,25 +53,36 @@ Public Class Form1
 
     Private Sub StartServer()
         Dim ip As IPAddress = IPAddress.Parse(serverIp)
-        listener = New TcpListener(ip, port)
-        listener.Start()
+        Dim newListener As New TcpListener(ip, port)
+        newListener.Start() ' si falla, el servidor que ya escuchaba sigue con su listener
+        listener = newListener
         appRunning = True
         ListenForConnections()
     End Sub
 
     Private Async Sub ListenForConnections()
         While appRunning
+            Dim client As TcpClient = Nothing
             Try
-                Dim client As TcpClient = Await listener.AcceptTcpClientAsync()
+                client = Await listener.AcceptTcpClientAsync()
                 If Not appRunning Then Exit While
                 AppendDebug("Conexión recibida." & Environment.NewLine)
                 client.ReceiveTimeout = timeoutMilliseconds
                 client.SendTimeout = timeoutMilliseconds
                 Dim stream As NetworkStream = client.GetStream()
                 Dim buffer(1024) As Byte
-                Dim bytesRead As Integer = Await stream.ReadAsync(buffer, 0, buffer.Length)
-                If Not appRunning Then Exit While
-                Dim request As String = Encoding.UTF8.GetString(buffer, 0, bytesRead)
+                Dim received As New MemoryStream()
+                Dim request As String = ""
+                Dim bytesRead As Integer
+                Dim bodyLength As Match
+                Do ' lee hasta tener las cabeceras y todo el cuerpo que anuncia Content-Length
+                    bytesRead = Await stream.ReadAsync(buffer, 0, buffer.Length)
+                    If Not appRunning Then Exit While
+                    received.Write(buffer, 0, bytesRead)
+                    request = Encoding.UTF8.GetString(received.ToArray())
+                    bodyLength = Regex.Match(request, "^Content-Length:\s*(\d+)", RegexOptions.IgnoreCase Or RegexOptions.Multiline)
+                Loop Until bytesRead = 0 OrElse (request.Contains(vbCrLf & vbCrLf) AndAlso
+                    received.Length - request.IndexOf(vbCrLf & vbCrLf) - 4 >= If(bodyLength.Success, CInt(bodyLength.Groups(1).Value), 0))
                 Dim bodyStart As Integer = request.IndexOf(vbCrLf & vbCrLf) + 4
                 If bodyStart > 3 And bodyStart < request.Length Then
                     Dim scannedCode As String = request.Substring(bodyStart).Trim()
@@ -95,9 +106,10 @@ Public Class Form1
                 Else
                     AppendDebug("No se encontró el código escaneado.")
                 End If
-                client.Close()
             Catch ex As Exception
                 If appRunning Then AppendDebug($"Error: {ex.Message}")
+            Finally
+                client?.Close()
             End Try
         End While
     End Sub
@@ -214,7 +226,7 @@ Public Class Form1
             LEstado.Text = "Estado > Se encuentra escuchando, sitúe el cursor donde desee dejar el dato."
             txtDebug.AppendText($"Servidor iniciado en {serverIp}:{port}{Environment.NewLine}")
         Catch ex As Exception
-
+            MessageBox.Show($"Error al iniciar el servidor: {ex.Message}", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

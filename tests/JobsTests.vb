@@ -37,7 +37,10 @@ Public Class JobsTests
                 Assert.True(form.btnStopListening.Enabled)
                 Assert.True(form.PictureBox2.Visible)
                 Assert.StartsWith("Estado > Se encuentra escuchando", form.LEstado.Text)
+                BoxShownBy(AddressOf form.Barrancar.PerformClick) ' otra vez, con el puerto ya en uso
                 Assert.False(Refused(18082))
+                form.btnStopListening.PerformClick()
+                Assert.True(Refused(18082))
             End Sub)
     End Sub
 
@@ -47,7 +50,7 @@ Public Class JobsTests
             Sub(form)
                 form.txtIPAddress.Text = "127.0.0.1"
                 form.txtPort.Text = "80a"
-                form.Barrancar.PerformClick()
+                BoxShownBy(AddressOf form.Barrancar.PerformClick)
                 Assert.Equal("COMENZAR", form.Barrancar.Text)
                 Assert.False(form.btnStopListening.Enabled)
                 Assert.Equal("", form.txtDebug.Text)
@@ -64,6 +67,8 @@ Public Class JobsTests
                 Assert.Contains("Código escaneado: ABC123", form.txtDebug.Text)
                 Assert.Equal(New Size(300, 100), form.PictureBoxCodigo.Image.Size)
                 Assert.Equal("ABC123", Clipboard.GetText())
+                Assert.EndsWith("Datos recibidos OK", Post(18083, "SPLIT1", pauseBeforeBody:=True))
+                Assert.Contains("Código escaneado: SPLIT1", form.txtDebug.Text)
                 For Each qrCode As String In {"http://a.b", "1234567890123456", "{1}"}
                     Post(18083, qrCode)
                     Assert.Equal(New Size(300, 300), form.PictureBoxCodigo.Image.Size)

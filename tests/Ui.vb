@@ -61,14 +61,18 @@ Friend Module Ui
         Return True
     End Function
 
-    ' Envía el código como lo hace la aplicación del móvil y devuelve la respuesta del servidor.
-    Friend Function Post(port As Integer, code As String) As String
+    ' Envía el código como lo hace la aplicación del móvil y devuelve la respuesta del servidor;
+    ' con pauseBeforeBody, las cabeceras y el cuerpo llegan en dos envíos.
+    Friend Function Post(port As Integer, code As String, Optional pauseBeforeBody As Boolean = False) As String
         Dim reply As Task(Of String) = Task.Run(
             Function()
                 Using client As New TcpClient("127.0.0.1", port)
-                    Dim request As Byte() = Encoding.UTF8.GetBytes(
-                        $"POST / HTTP/1.1{vbCrLf}Host: 127.0.0.1{vbCrLf}Content-Length: {Encoding.UTF8.GetByteCount(code)}{vbCrLf}{vbCrLf}{code}")
-                    client.GetStream().Write(request, 0, request.Length)
+                    Dim headers As Byte() = Encoding.UTF8.GetBytes(
+                        $"POST / HTTP/1.1{vbCrLf}Host: 127.0.0.1{vbCrLf}Content-Length: {Encoding.UTF8.GetByteCount(code)}{vbCrLf}{vbCrLf}")
+                    Dim body As Byte() = Encoding.UTF8.GetBytes(code)
+                    client.GetStream().Write(headers, 0, headers.Length)
+                    If pauseBeforeBody Then Thread.Sleep(300)
+                    client.GetStream().Write(body, 0, body.Length)
                     Return New StreamReader(client.GetStream()).ReadToEnd()
                 End Using
             End Function)

@@ -215,7 +215,7 @@ Public Class Form1
     End Sub
 
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Barrancar.Click
+    Private Sub Barrancar_Click(sender As Object, e As EventArgs) Handles Barrancar.Click
         Try
             serverIp = txtIPAddress.Text
             port = CInt(txtPort.Text)
